@@ -62,7 +62,7 @@ Friend Class Config
             If MessageBox.Show("Procedere con l'esportazione massiva dell'anagrafica clienti verso eService?", "wcDMSWincar", _
             MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Return
             ' Controllo preventivamente se nell'archivio sono presenti Clienti senza il consenso alla privacy
-            Dim ClientiSenzaPr As Integer = ClientiSenzaPrivacy()
+            Dim ClientiSenzaPr As Integer = Driver.ClientiSenzaPrivacy()
             ' Customers without privacy consent are excluded unless the user answers Yes; with
             ' none in the register no question is asked.
             Dim NonLinviareSenzaPr As Boolean = True
@@ -75,7 +75,7 @@ Friend Class Config
             Me.Cursor = Cursors.WaitCursor
             Me.Enabled = False
 
-            Dim dati As String = AllineamentoClienti(NonLinviareSenzaPr)
+            Dim dati As String = Driver.AllineamentoClienti(NonLinviareSenzaPr)
 
             Me.Enabled = True
             Me.Cursor = Cursors.Default

@@ -98,6 +98,9 @@ Namespace DMS
 
         '''<remarks/>
         Both
+
+        '''<remarks/>
+        NoSide
     End Enum
 
     '''<remarks/>
@@ -141,6 +144,30 @@ Namespace DMS
 
         '''<remarks/>
         DamageReplace
+
+        '''<remarks/>
+        DamageAligneamentToPoint5
+
+        '''<remarks/>
+        DamageAligneamentToPoint6
+
+        '''<remarks/>
+        DamageLightLow
+
+        '''<remarks/>
+        DamageLightHigh
+
+        '''<remarks/>
+        DamageMediumLow
+
+        '''<remarks/>
+        DamageMediumHigh
+
+        '''<remarks/>
+        DamageHighLow
+
+        '''<remarks/>
+        DamageHighHigh
     End Enum
 
     '''<remarks/>

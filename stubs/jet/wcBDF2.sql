@@ -1,0 +1,4 @@
+-- Layout of wcBDF2.dat (the part-code descriptions, Descrizioni) as the program reads it.
+CREATE TABLE Descrizioni (
+  GROUP1 TEXT COLLATE NOCASE, GROUP2 TEXT COLLATE NOCASE, GROUP3 TEXT COLLATE NOCASE,
+  GROUP4 TEXT COLLATE NOCASE, GROUP5 TEXT COLLATE NOCASE);
