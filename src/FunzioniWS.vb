@@ -1662,6 +1662,11 @@ Public Module FunzioniWS
                     f1 = f1 & " , " & cp_ToStr("T", "Euro", 0)
                     f1 = f1 & " ) "
 
+                    If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                        Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
+                        If insertNew Then CancellaPratica(id)
+                        Return False
+                    End If
 
                 End If
 
