@@ -27,6 +27,9 @@ Friend Class Config
         ProxyDomain.Text = Modulo_Dichiarazioni.ProxyDomain
         ProxyIp.Text = Modulo_Dichiarazioni.ProxyIp
         ProxyPort.Text = Modulo_Dichiarazioni.ProxyPort.ToString()
+
+        btnInvCliCSV.Visible = blnInviaClientiCSV
+        btnInvCli.Visible = blnInviaClientiServizio
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -65,11 +65,18 @@ Public Class Installation
         Return File.ReadAllText(Path.Combine(Bin, "wcDMSWebcar.log"))
     End Function
 
-    Public Shared Sub Run(ByVal program As String, ByVal args As String())
-        Dim info As New ProcessStartInfo(program, String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False}
+    ''' <summary>Runs the host example on this folder: one Init_driver method; returns what it prints.</summary>
+    Public Function Host(ByVal method As String, ByVal id As Integer) As String
+        Return Run("mono", {Path.Combine(Bin, "HostExample.exe"), Folder, Folder & "/Imposta.dat", method, CStr(id)})
+    End Function
+
+    Public Shared Function Run(ByVal program As String, ByVal args As String()) As String
+        Dim info As New ProcessStartInfo(program, String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using p As Process = Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
             Assert.True(p.WaitForExit(120000), program & " did not end")
+            Return output
         End Using
-    End Sub
+    End Function
 
 End Class

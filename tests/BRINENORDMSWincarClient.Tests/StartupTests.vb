@@ -56,4 +56,11 @@ Public Class StartupTests
         File.Delete(dated(recent))
     End Sub
 
+    <Fact>
+    Public Sub TheHostGetsTheCheckThroughInitDriver()
+        Dim inst As New Installation
+        inst.Sql(inst.Archivi, "INSERT INTO CARVEI (F_NUMPRA, F_CODCLI, F___ESTR, F_TARGAV, F_DESMOD) VALUES (7, 0, -1, 'AB123CD', 'Panda')")
+        Assert.Equal("La pratica 7 contiene le seguenti mancanze/omissioni:" & vbNewLine & "Cliente non anagrafizzato sulla pratica" & vbNewLine & "Data inserimento" & vbNewLine & "Chilometri veicolo" & vbNewLine & "Telaio veicolo" & vbNewLine & "Non è possibile inviare la commessa in stato Aperta" & vbNewLine & "Preventivo non presente" & vbNewLine & "Nessun inconveniente presente sul preventivo" & vbLf, inst.Host("CheckPratica", 7))
+    End Sub
+
 End Class
