@@ -142,12 +142,13 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
 {
     char **lines = NULL, *path = unix_path(file);
     int crlf = 1, n = read_lines(path, &lines, &crlf), i, inside = 0, found = -1, last = -1;
+    const char *eol;
     FILE *f;
     if (n < 0) {
         n = 0;
         lines = NULL;
-        crlf = 1;
     }
+    eol = crlf ? "\r\n" : "\n";
     for (i = 0; i < n; i++) {
         if (is_section(lines[i], NULL)) {
             inside = is_section(lines[i], section);
@@ -169,15 +170,15 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
     for (i = 0; i < n; i++) {
         if (i == found) {
             if (value)
-                fprintf(f, "%s=%s%s", key, value, crlf ? "\r\n" : "\n");
+                fprintf(f, "%s=%s%s", key, value, eol);
         } else {
-            fprintf(f, "%s%s", lines[i], crlf ? "\r\n" : "\n");
+            fprintf(f, "%s%s", lines[i], eol);
         }
         if (i == last && found < 0 && key && value)
-            fprintf(f, "%s=%s%s", key, value, crlf ? "\r\n" : "\n");
+            fprintf(f, "%s=%s%s", key, value, eol);
     }
     if (last < 0 && key && value)
-        fprintf(f, "[%s]%s%s=%s%s", section, crlf ? "\r\n" : "\n", key, value, crlf ? "\r\n" : "\n");
+        fprintf(f, "[%s]%s%s=%s%s", section, eol, key, value, eol);
     fclose(f);
     free_lines(lines, n);
     return 1;
