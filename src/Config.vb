@@ -91,7 +91,7 @@ Friend Class Config
             Dim l As New ListBox
             ' Index 1 needs the returned text to have at least two parts; otherwise the exception
             ' is logged below and no list is shown.
-            clisRows = dati.Split(vbCrLf)(1).Split(vbNewLine)
+            clisRows = dati.Split({vbCrLf}, 2, StringSplitOptions.None)(1).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries)
             l.Items.AddRange(clisRows)
             l.Dock = DockStyle.Fill
             f.Controls.Add(l)

@@ -49,7 +49,7 @@ Public Class WindowsTests
         inst.Sql(inst.Tabelle, "INSERT INTO CLIENT (F_CODCLI, F_RAGSOC, F_CODFIS, F_TELEFO, F_PRIVACY) VALUES (1, 'ACME', 'A1', '030', -1), (2, 'BETA', 'B2', '030', 0)")
         host.Initialize(inst.Folder, inst.Folder & "/Imposta.dat")
         blnInviaClientiServizio = True
-        Dim listed As String = Nothing
+        Dim listed As String() = Nothing
         Ui.Run(AddressOf host.Config,
             Ui.OnForm(Of Config)(Sub(f) Ui.Click(f.btnInvCliCSV)),
             Ui.OnMessage(Sub(box, text) Ui.Answer(box, "Yes")),
@@ -58,14 +58,14 @@ Public Class WindowsTests
                              Ui.Answer(box, "No")
                          End Sub),
             New Ui.Step With {.Accepts = Function(f) f.Controls.OfType(Of ListBox).Any, .Act = Sub(f)
-                                                                                                 listed = String.Join("", f.Controls.OfType(Of ListBox).Single.Items.Cast(Of String))
+                                                                                                 listed = f.Controls.OfType(Of ListBox).Single.Items.Cast(Of String).ToArray
                                                                                                  f.Close()
                                                                                              End Sub},
             Ui.OnForm(Of Config)(Sub(f) Ui.Click(f.btnInvCli)),
             Ui.OnMessage(Sub(box, text) Ui.Answer(box, "Yes")),
             Ui.OnMessage(Sub(box, text) Ui.Answer(box, "OK")),
             Ui.OnForm(Of Config)(Sub(f) f.Close()))
-        Assert.Contains("Sono stati trasferiti 1 clienti", listed)
+        Assert.Equal({"Sono stati trasferiti 1 clienti"}, listed)
         Assert.Equal(-1L, inst.Row(inst.Tabelle, "SELECT F___ESID FROM CLIENT WHERE F_CODCLI = 1")(0))
         ' The customer send then takes the one the alignment left out.
         Assert.Equal(2L, inst.Row(inst.Tabelle, "SELECT F___ESID FROM CLIENT WHERE F_CODCLI = 2")(0))
