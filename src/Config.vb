@@ -90,7 +90,7 @@ Friend Class Config
             f.Top = Me.Top
             Dim l As New ListBox
             ' Index 1 needs the returned text to have at least two parts; otherwise the exception
-            ' is logged below and no list is shown.
+            ' is logged and shown below and no list is shown.
             clisRows = dati.Split({vbCrLf}, 2, StringSplitOptions.None)(1).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries)
             l.Items.AddRange(clisRows)
             l.Dock = DockStyle.Fill
@@ -101,13 +101,16 @@ Friend Class Config
             f.TopMost = True
             f.ShowDialog()
             f.Close()
+            f.Dispose()
             Me.TopMost = True
         Catch ex As Exception
-            Logga(ex.Message, Funzioni.LogType.Info)
+            Logga(ex.Message, Funzioni.LogType.Error)
+            MessageBox.Show(ex.Message, "wcDMSWincar", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         Finally
-            ' Re-enables the dialog even when the export fails.
+            ' Re-enables the dialog and restores the cursor even when the export fails.
             Me.Enabled = True
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvCli.Click

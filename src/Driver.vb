@@ -71,8 +71,8 @@ Module Driver
         Dim delimiterParameterSeparator = "|"c
 
         ' Segments are split on "-" before "|", so no value may contain a hyphen: a path such as
-        ' "C:\My-App" is cut at the hyphen. Segments are not trimmed, so a space before the next
-        ' "-" stays in the value, and a space inside a key stops it from matching.
+        ' "C:\My-App" is cut at the hyphen. A space before the next "-" stays in a value, but is
+        ' trimmed from an option that has none; a space inside a key stops it from matching.
         For Each parametro As String In CommandLine.Split({delimiterParameterStart})
             ' Example: "-apppath|C:\W@C:\W\Imposta.dat -in" gives the segments "",
             ' "apppath|C:\W@C:\W\Imposta.dat " and "in".
@@ -82,7 +82,7 @@ Module Driver
                 kvp = New KeyValuePair(Of String, String)(splitted(0), splitted(1))
             ElseIf Not String.IsNullOrEmpty(parametro) Then
                 Dim splitted = parametro.Split({delimiterParameterSeparator})
-                kvp = New KeyValuePair(Of String, String)(splitted(0), String.Empty)
+                kvp = New KeyValuePair(Of String, String)(splitted(0).Trim, String.Empty)
             End If
             If Not String.IsNullOrEmpty(kvp.Key) Then
                 If String.Equals(kvp.Key.ToLower(), "apppath") Then
@@ -635,7 +635,7 @@ Module Driver
             For i As Integer = 0 To aryFi.Length - 1
                 Dim LogDay = aryFi(i).Name.Split("_"c)
                 If LogDay.Length = 1 Then
-                    IO.File.Delete(aryFi(i).FullName)
+                    If Not aryFi(i).Name.Equals("wcDMSWebcar.log", StringComparison.OrdinalIgnoreCase) Then IO.File.Delete(aryFi(i).FullName)
                 Else
                     Dim LogFileDate As Date
                     ' The hyphens are turned back into slashes and the date is parsed with the

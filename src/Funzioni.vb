@@ -185,7 +185,7 @@ Module Funzioni
                         If IsDBNull(Var) Or Trim(CStr(Var)) = "" Then
                             Var = "0"
                         End If
-                        Res = String.Format("###########0.00", Var)
+                        Res = String.Format("{0:###########0.00}", CDec(Var))
                         Res = CStr(Res).Replace(",", ".")
                     End If
 

@@ -40,7 +40,8 @@ Public Class LogConsole
             Button1.Visible = False
             Button1.Text = ""
             txtLog.Text = ""
-
+            Timer1.Stop()
+            Exit Sub
         End If
         lblSec.Text = MyValDouble(lblSec.Text) - 1
 

@@ -86,7 +86,7 @@ Class Test
             Dim txt As New ListBox
 
             ' Index 1 needs at least one line break in exportOutput. Without one, the exception
-            ' goes to the Catch, which only logs it, so no error list appears.
+            ' goes to the Catch, which logs and shows it, and no error list appears.
             Dim errori As String = exportOutput.Split(vbCrLf)(1)
 
             ' Each line of the second segment becomes one item in the list shown to the user.
@@ -105,10 +105,12 @@ Class Test
 
         Catch ex As Exception
 
-            Logga(ex.Message, LogType.Info)
+            Logga(ex.Message, LogType.Error)
+            MessageBox.Show(ex.Message, "wcDMSWincar", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             Me.Enabled = True
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 

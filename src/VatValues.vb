@@ -103,7 +103,7 @@ Public Class VatValues
 
         If vatValue > 0 Then
 
-            Dim dt As DataTable = ApriDataTable("SELECT * FROM CodiciIVA WHERE F_IVA_PERCEN = " & vatValue, NFILE_Tabelle)
+            Dim dt As DataTable = ApriDataTable("SELECT * FROM CodiciIVA WHERE F_IVA_PERCEN = " & cp_ToStr("V", vatValue, 0), NFILE_Tabelle)
 
             If dt Is Nothing OrElse dt.Rows.Count = 0 Then
 
@@ -116,8 +116,8 @@ Public Class VatValues
                     Dim _Descri As String = String.Format("IVA {0} %", vatValue)
                     Dim _sqlStatement As String = "INSERT INTO CodiciIVA (F_IVA_CODIVA, F_IVA_CODICE, F_IVA_PERCEN, F_IVA_DESCRI) VALUES ( "
                     _sqlStatement &= _Codice
-                    _sqlStatement &= " , " & CStr(vatValue)
-                    _sqlStatement &= " , " & CStr(vatValue)
+                    _sqlStatement &= " , " & cp_ToStr("V", vatValue, 0)
+                    _sqlStatement &= " , " & cp_ToStr("V", vatValue, 0)
                     _sqlStatement &= " , " & cp_ToStr("T", _Descri, 0)
                     _sqlStatement &= " ) "
 

@@ -41,6 +41,8 @@ Public Class ConversionsTests
             Assert.Equal("0", cp_ToStr(t, DBNull.Value))
             Assert.Equal("0", cp_ToStr(t, Nothing))
         Next
+        Assert.Equal("1234.50", cp_ToStr("S", 1234.5))
+        Assert.Equal("0.00", cp_ToStr("S", ""))
     End Sub
 
     <Fact>

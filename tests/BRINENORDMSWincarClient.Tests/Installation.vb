@@ -57,12 +57,13 @@ Public Class Installation
         Assert.True(PercorsiFile(Folder, Folder & "\Imposta.dat"))
     End Sub
 
-    ''' <summary>Starts the program in this folder with the options given; returns its log.</summary>
+    ''' <summary>Starts the program in this folder with the options given; returns this run's log.</summary>
     Public Function Start(ParamArray options As String()) As String
         Dim args As New List(Of String) From {Path.Combine(Bin, "BRINENORDMSWincarClient.exe"), "-apppath|" & Folder & "@" & Folder & "/Imposta.dat|"}
         args.AddRange(options)
         Run("mono", args.ToArray)
-        Return File.ReadAllText(Path.Combine(Bin, "wcDMSWebcar.log"))
+        Dim log = File.ReadAllText(Path.Combine(Bin, "wcDMSWebcar.log"))
+        Return log.Substring(log.LastIndexOf("[Info] -> Avvio programma"))
     End Function
 
     ''' <summary>Runs the host example on this folder: one Init_driver method; returns what it prints.</summary>

@@ -50,6 +50,11 @@ Public Class StartupTests
         Dim inst As New Installation
         inst.Start()
         Assert.Equal("yesterday", File.ReadAllText(dated(yesterday)))
+        ' A second start on the same day keeps the day's log.
+        File.AppendAllText(logFile, "earlier today" & vbCrLf)
+        inst.Start()
+        Assert.Contains("earlier today", File.ReadAllText(logFile))
+        Assert.DoesNotContain("[Error]", File.ReadAllText(logFile))
         Assert.False(File.Exists(dated(old)))
         Assert.True(File.Exists(dated(recent)))
         File.Delete(dated(yesterday))

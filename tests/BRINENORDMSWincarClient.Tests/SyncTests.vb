@@ -28,8 +28,9 @@ Public Class SyncTests
     <Fact>
     Public Sub SendCusAlignsCustomersWithPrivacyInOneCall()
         inst.Sql(inst.Tabelle, "INSERT INTO CLIENT (F_CODCLI, F_RAGSOC, F_CODFIS, F_PRIVACY) VALUES (1, 'ACME', 'A1', -1), (2, 'BETA', 'B2', 0), (3, 'GAMMA', 'C3', 1)")
-        Dim log = inst.Start("-sendcus")
+        Dim log = inst.Start("-sendcus", "-checkcliente|2")
         Assert.Contains("Sono stati trasferiti 2 clienti", log)
+        Assert.Contains("Il cliente con codice 2 contiene", log)
         Assert.Equal(-1L, inst.Row(inst.Tabelle, "SELECT F___ESID FROM CLIENT WHERE F_CODCLI = 1")(0))
         Assert.Equal(-2L, inst.Row(inst.Tabelle, "SELECT F___ESID FROM CLIENT WHERE F_CODCLI = 3")(0))
         Assert.Equal(1L, inst.Row(inst.Tabelle, "SELECT COUNT(*) FROM CLIENT WHERE F___ESUP IS NULL")(0))

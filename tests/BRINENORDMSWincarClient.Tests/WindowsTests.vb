@@ -72,6 +72,26 @@ Public Class WindowsTests
     End Sub
 
     <Fact>
+    Public Sub ConfigShowsAFailedAlignment()
+        File.AppendAllText(inst.ParametriIni, "ProxyIp=http://localhost:3128" & vbCrLf & "ProxyPort=3128" & vbCrLf)
+        inst.Sql(inst.Tabelle, "INSERT INTO CLIENT (F_CODCLI, F_RAGSOC, F_CODFIS, F_PRIVACY) VALUES (1, 'ACME', 'A1', -1)")
+        host.Initialize(inst.Folder, inst.Folder & "/Imposta.dat")
+        Dim shown As String = Nothing
+        Ui.Run(AddressOf host.Config,
+            Ui.OnForm(Of Config)(Sub(f) Ui.Click(f.btnInvCliCSV)),
+            Ui.OnMessage(Sub(box, text) Ui.Answer(box, "Yes")),
+            Ui.OnMessage(Sub(box, text)
+                             shown = text
+                             Ui.Answer(box, "OK")
+                         End Sub),
+            Ui.OnForm(Of Config)(Sub(f)
+                                     Assert.Equal(Cursors.Default, f.Cursor)
+                                     f.Close()
+                                 End Sub))
+        Assert.Contains("URI", shown)
+    End Sub
+
+    <Fact>
     Public Sub TestWindowButtonsRunTheirOperations()
         inst.CompleteDossier(8)
         inst.Sql(inst.Archivi, "INSERT INTO CARVEI (F_NUMPRA, F_CODCLI) VALUES (7, 1)")
@@ -104,6 +124,23 @@ Public Class WindowsTests
                        f.ShowDialog()
                        Assert.False(f.Visible)
                        Assert.Equal("", f.txtLog.Text)
+                   End Using
+                   ' Shown without a dialog, the window stays as it is shown anew once the countdown hid it.
+                   Using f As New LogConsole
+                       f.Timer1.Interval = 20
+                       f.Show()
+                       f.Timer1.Start()
+                       Do While f.Visible
+                           Application.DoEvents()
+                       Loop
+                       f.Show()
+                       f.txtLog.Text = "Ricezione terminata"
+                       Dim until = Now.AddSeconds(1)
+                       Do While Now < until
+                           Application.DoEvents()
+                       Loop
+                       Assert.True(f.Visible)
+                       Assert.Equal("Ricezione terminata", f.txtLog.Text)
                    End Using
                End Sub)
     End Sub
