@@ -49,8 +49,8 @@ Public Module FunzioniWS
                 prxyIp += ":" & ProxyPort.ToString
             End If
             prxy = New WebProxy(prxyIp)
-            prxy.Credentials = CType(nwCred, System.Net.ICredentials)
-            eServiceProxy.Proxy = CType(prxy, System.Net.IWebProxy)
+            prxy.Credentials = nwCred
+            eServiceProxy.Proxy = prxy
         End If
 
         Return eServiceProxy
@@ -68,33 +68,32 @@ Public Module FunzioniWS
     Public Function AllineamentoClienti(Optional OnlyPrivacy As Boolean = True) As String
         Dim eService As BRINENOR.DMS.WincarClient.DMS.Service1 = GetProxy(wsUserid, wsPassword)
 
-        Dim f1 As String = ""
-        Dim messaggioResult As String = ""
+        Dim messaggio As String = ""
         Dim uploaded As Integer = 0
 
         ' Only customers never aligned (F___ESID 0 or NULL) that have both a company name and a
         ' fiscal code are sent.
-        Dim WhereClosure As String = "SELECT * FROM CLIENT WHERE (F___ESID = 0 OR F___ESID IS NULL) AND F_RAGSOC IS NOT NULL AND F_CODFIS IS NOT NULL "
+        Dim query As String = "SELECT * FROM CLIENT WHERE (F___ESID = 0 OR F___ESID IS NULL) AND F_RAGSOC IS NOT NULL AND F_CODFIS IS NOT NULL "
 
         If OnlyPrivacy Then
             ' ABS accepts both -1 and 1 as "privacy given".
-            WhereClosure = WhereClosure & " AND ABS(F_PRIVACY) = 1"
+            query = query & " AND ABS(F_PRIVACY) = 1"
         End If
 
-        Dim dt As DataTable = Funzioni.ApriDataTable(WhereClosure, NFILE_Tabelle)
+        Dim dt As DataTable = Funzioni.ApriDataTable(query, NFILE_Tabelle)
         dt.TableName = "Clienti"
 
         If dt.Rows.Count = 0 Then
-            f1 = f1 & "Nessun cliente da trasferire." & vbCrLf
-            Return f1
+            messaggio = messaggio & "Nessun cliente da trasferire." & vbCrLf
+            Return messaggio
         End If
 
         Dim result As New BRINENOR.DMS.WincarClient.DMS.DMSLoadNewCustomersResult
         Try
             result = eService.SendCustomersList(dt, matricolaWincar)
         Catch ex As Exception
-            f1 = f1 & "Si sono verificati degli errori nella fase di invio clienti ad eService: " & ex.Message
-            Return f1
+            messaggio = messaggio & "Si sono verificati degli errori nella fase di invio clienti ad eService: " & ex.Message
+            Return messaggio
         End Try
 
         ' An empty or missing code list means nothing was aligned; the service message is returned
@@ -102,28 +101,26 @@ Public Module FunzioniWS
         If Not result.WebcarCustomerCodeList Is Nothing AndAlso result.WebcarCustomerCodeList.Length > 0 Then
             uploaded = AbbinaCodiciClientiWebcar(result.WebcarCustomerCodeList)
             If uploaded > 0 Then
-                f1 = f1 & "Sono stati trasferiti " & uploaded & " clienti" & vbCrLf
+                messaggio = messaggio & "Sono stati trasferiti " & uploaded & " clienti" & vbCrLf
             End If
 
         Else
-            messaggioResult = result.Message & vbCrLf & "Nessun cliente inviato."
-            f1 = messaggioResult
-            Return f1
+            Return result.Message & vbCrLf & "Nessun cliente inviato."
         End If
 
         If result.Message.Length > 0 Then
             Logga(result.Message, LogType.Warn)
         End If
 
-        Return f1
+        Return messaggio
 
     End Function
 
     Public Function ClientiSenzaPrivacy() As Integer
         Dim ris As Integer = 0
         ' Rows with NULL F_PRIVACY are not counted, because ABS(NULL) <> 1 is not true in SQL.
-        Dim WhereClosure As String = "SELECT * FROM CLIENT WHERE (F___ESID = 0 OR F___ESID IS NULL) AND ABS(F_PRIVACY) <> 1"
-        Dim dt As DataTable = Funzioni.ApriDataTable(WhereClosure, NFILE_Tabelle)
+        Dim query As String = "SELECT * FROM CLIENT WHERE (F___ESID = 0 OR F___ESID IS NULL) AND ABS(F_PRIVACY) <> 1"
+        Dim dt As DataTable = Funzioni.ApriDataTable(query, NFILE_Tabelle)
         dt.TableName = "ClientiSenzaPrivacy"
         ris = dt.Rows.Count
         Return ris
@@ -162,18 +159,18 @@ Public Module FunzioniWS
     End Function
 
     Public Sub ClientiInvia(Optional ByVal id As Long = 0)
-        Dim f1 As String = ""
+        Dim sql As String = ""
         If id = 0 Then
             ' With no id, every customer never stamped by a successful upload is sent.
             ' ClienteInvia stamps F___ESUP on success, so those rows drop out of later runs.
-            f1 = "SELECT * FROM Client WHERE F___ESUP IS NULL"
+            sql = "SELECT * FROM Client WHERE F___ESUP IS NULL"
         Else
-            f1 = "SELECT * FROM Client WHERE F_CODCLI = " & CStr(id)
+            sql = "SELECT * FROM Client WHERE F_CODCLI = " & CStr(id)
         End If
 
         Try
 
-            Dim dt As DataTable = Funzioni.ApriDataTable(f1, NFILE_Tabelle)
+            Dim dt As DataTable = Funzioni.ApriDataTable(sql, NFILE_Tabelle)
 
             If dt.Rows.Count = 0 Then
                 Logga("Nessun cliente da inviare", LogType.Info)
@@ -207,7 +204,7 @@ Public Module FunzioniWS
     ''' is only logged.
     ''' </summary>
     Private Sub ClienteInvia(ByVal dr As DataRow)
-        Dim f1 As String
+        Dim sql As String
         Dim idCliente As Integer
         Dim cus As New CustomerWCDTO
         Dim result As BRINENOR.DMS.WincarClient.DMS.DMSUpdateResult
@@ -256,11 +253,11 @@ Public Module FunzioniWS
             ' Only a positive service id counts as success. Otherwise F___ESUP stays NULL and the
             ' customer is picked up again by the next ClientiInvia.
             If result.eServiceId > 0 Then
-                f1 = " UPDATE CLIENT SET "
-                f1 = f1 & " F___ESID = " & CStr(result.eServiceId)
-                f1 = f1 & " , F___ESUP=" & cp_ToStr("D", Now, 0)
-                f1 = f1 & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
-                EseguiSQL2(f1, NFILE_Tabelle)
+                sql = " UPDATE CLIENT SET "
+                sql = sql & " F___ESID = " & CStr(result.eServiceId)
+                sql = sql & " , F___ESUP=" & cp_ToStr("D", Now, 0)
+                sql = sql & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
+                EseguiSQL2(sql, NFILE_Tabelle)
                 Logga("Cliente " & idCliente & " trasferito correttamente", LogType.Info)
             Else
                 If result.Message <> "" Then
@@ -280,20 +277,20 @@ Public Module FunzioniWS
     End Sub
 
     Public Function PraticheInvia(Optional ByVal id As Long = 0, Optional ByVal toDelete As Boolean = False) As Boolean
-        Dim f1 As String = ""
+        Dim sql As String = ""
         If id = 0 Then
             ' Only dossiers never uploaded and flagged for transfer are picked. When
             ' TentativiSincronia is positive, rows whose F___ESTN has reached it are skipped.
-            f1 = "SELECT * FROM Carvei WHERE F___ESUP IS NULL AND F___ESTR <> 0"
+            sql = "SELECT * FROM Carvei WHERE F___ESUP IS NULL AND F___ESTR <> 0"
             If TentativiSincronia > 0 Then
-                f1 = f1 & " AND F___ESTN < " & TentativiSincronia
+                sql = sql & " AND F___ESTN < " & TentativiSincronia
             End If
         Else
-            f1 = "SELECT * FROM Carvei WHERE F_NUMPRA = " & CStr(id)
+            sql = "SELECT * FROM Carvei WHERE F_NUMPRA = " & CStr(id)
         End If
 
         Try
-            Dim dt As DataTable = Funzioni.ApriDataTable(f1, NFILE_Archivi)
+            Dim dt As DataTable = Funzioni.ApriDataTable(sql, NFILE_Archivi)
 
             If dt.Rows.Count = 0 Then
                 Logga("Nessuna pratica da inviare", LogType.Info)
@@ -306,7 +303,7 @@ Public Module FunzioniWS
             ' The function returns after the first row that passes CheckPratica, so one call sends
             ' at most one dossier. Rows failing the check are logged and skipped. With no row sent
             ' the result is False.
-            For Each r As DataRow In Funzioni.ApriDataTable(f1, NFILE_Archivi).Rows
+            For Each r As DataRow In Funzioni.ApriDataTable(sql, NFILE_Archivi).Rows
 
                 If toDelete Then
                     Return PraticaInvia(r, toDelete)
@@ -334,7 +331,7 @@ Public Module FunzioniWS
     ''' True when the service accepted it or deleted it.
     ''' </summary>
     Private Function PraticaInvia(ByVal drPra As DataRow, Optional ByVal toDelete As Boolean = False) As Boolean
-        Dim f1 As String
+        Dim sql As String
         Dim result As BRINENOR.DMS.WincarClient.DMS.DMSUpdateResult
         Dim idCliente As Integer = 0
         Dim idPratica As Integer
@@ -343,14 +340,14 @@ Public Module FunzioniWS
 
         idPratica = MyValInt(GetFieldNull(drPra("F_NUMPRA"), 0))
 
-        Dim id1 As Integer = 0
+        Dim soloLocale As Integer = 0
 
         ' With a delete request and no service id, the dossier was never sent, so there is nothing
         ' to delete remotely.
-        If toDelete AndAlso Val(GetFieldNull(drPra("F___ESID"), 0).ToString) = 0 Then id1 = 1
+        If toDelete AndAlso Val(GetFieldNull(drPra("F___ESID"), 0).ToString) = 0 Then soloLocale = 1
 
         'Controllo se devo eliminare la pratica. Se non ho mai trasferito la pratica la canacello localmente senza chiamare il ws.
-        If id1 = 1 Then
+        If soloLocale = 1 Then
             ScriviLogESUL(2, "PRATICA ELIMINATA", idPratica)
             Return True
         End If
@@ -504,11 +501,11 @@ Public Module FunzioniWS
                     cus.EServiceId = result1.eServiceId
                     cus.LastWincarUpdate = Now
 
-                    f1 = " UPDATE CLIENT SET "
-                    f1 = f1 & " F___ESID = " & CStr(result1.eServiceId)
-                    f1 = f1 & " , F___ESUP=" & cp_ToStr("D", Now, 0)
-                    f1 = f1 & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
-                    EseguiSQL2(f1, NFILE_Tabelle)
+                    sql = " UPDATE CLIENT SET "
+                    sql = sql & " F___ESID = " & CStr(result1.eServiceId)
+                    sql = sql & " , F___ESUP=" & cp_ToStr("D", Now, 0)
+                    sql = sql & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
+                    EseguiSQL2(sql, NFILE_Tabelle)
 
                     ScriviLogESUL(2, "Cliente presente sulla pratica trasferito correttamente", idPratica)
                     Logga("Cliente presente sulla pratica trasferito correttamente", LogType.Info)
@@ -539,10 +536,10 @@ Public Module FunzioniWS
                     End Try
                     cus.LastWincarUpdate = Now
 
-                    f1 = " UPDATE CLIENT SET "
-                    f1 = f1 & " F___ESUP=" & cp_ToStr("D", Now, 0)
-                    f1 = f1 & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
-                    EseguiSQL2(f1, NFILE_Tabelle)
+                    sql = " UPDATE CLIENT SET "
+                    sql = sql & " F___ESUP=" & cp_ToStr("D", Now, 0)
+                    sql = sql & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
+                    EseguiSQL2(sql, NFILE_Tabelle)
 
                     ScriviLogESUL(2, "Cliente presente sulla pratica aggiornato correttamente", idPratica)
                 End If
@@ -841,8 +838,7 @@ Public Module FunzioniWS
                             ' upload.
                             If cod_gui = "" Then
                                 'Creazione codice guida su WebCar
-                                Dim lOCGuid As Guid = Guid.NewGuid
-                                cod_gui = lOCGuid.ToString
+                                cod_gui = Guid.NewGuid.ToString
                                 EseguiSQL2("UPDATE RIGPRE SET F_CODGUI = " & cp_ToStr("T", cod_gui, 0) & " WHERE ID_CODPRE = " & idPratica & " AND F_NUMPRE = 1 AND F_ORDINE = " & GetFieldNull(drRig("F_ORDINE"), 0), NFILE_Archivi)
                             End If
 
@@ -946,13 +942,13 @@ Public Module FunzioniWS
             ' F___ESID, the job number and the DMS id are kept locally. F___ESUP takes the dossier
             ' out of the next batch. Val gives 0 for a job number with no leading digits.
             If result.eServiceId > 0 Then
-                f1 = " UPDATE CARVEI SET "
-                f1 = f1 & " F___ESUP=" & cp_ToStr("D", Now, 0)
-                f1 = f1 & " , F___ESID=" & CStr(result.eServiceId)
-                f1 = f1 & " , F___ESNC=" & cp_ToStr("N", Val(result.numeroCommessa), 0)
-                f1 = f1 & " , F___ESWC=" & cp_ToStr("N", result.idDMS, 0)
-                f1 = f1 & " WHERE F_NUMPRA = " & cp_ToStr("N", idPratica, 0)
-                EseguiSQL2(f1, NFILE_Archivi)
+                sql = " UPDATE CARVEI SET "
+                sql = sql & " F___ESUP=" & cp_ToStr("D", Now, 0)
+                sql = sql & " , F___ESID=" & CStr(result.eServiceId)
+                sql = sql & " , F___ESNC=" & cp_ToStr("N", Val(result.numeroCommessa), 0)
+                sql = sql & " , F___ESWC=" & cp_ToStr("N", result.idDMS, 0)
+                sql = sql & " WHERE F_NUMPRA = " & cp_ToStr("N", idPratica, 0)
+                EseguiSQL2(sql, NFILE_Archivi)
                 ScriviLogESUL(2, "Pratica trasferita correttamente", idPratica)
                 Logga("Pratica " & idPratica & " trasferita correttamente", LogType.Info)
             Else
@@ -1015,7 +1011,7 @@ Public Module FunzioniWS
     ''' </summary>
     Private Function ClienteRicevi(cus As BRINENOR.DMS.WincarClient.DMS.CustomerWCDTO) As String
 
-        Dim f1 As String = String.Empty
+        Dim sql As String = String.Empty
 
         Dim insertNew As Boolean = False
         ' The service id is the main matching key, so a customer without it is rejected.
@@ -1054,14 +1050,14 @@ Public Module FunzioniWS
 
                 idCliente = MyValInt(GetFieldNull(dt.Rows(0)("Ultimo"), 0)) + 1
 
-                f1 = " INSERT INTO CLIENT ( F_CODCLI, F___ESID ) VALUES ( "
-                f1 = f1 & CStr(idCliente)
-                f1 = f1 & " , " & CStr(cus.EServiceId)
-                f1 = f1 & " ) "
+                sql = " INSERT INTO CLIENT ( F_CODCLI, F___ESID ) VALUES ( "
+                sql = sql & CStr(idCliente)
+                sql = sql & " , " & CStr(cus.EServiceId)
+                sql = sql & " ) "
 
                 ' Only the key and F___ESID are inserted. The UPDATE below fills the rest, and if
                 ' it fails the inserted row is deleted again, so no half-filled customer remains.
-                If EseguiSQL(f1, NFILE_Tabelle) = 0 Then
+                If EseguiSQL(sql, NFILE_Tabelle) = 0 Then
                     Logga("Cliente non aggiornato " & cus.EServiceId, LogType.Warn)
                     Return "Cliente non aggiornato " & cus.EServiceId
                 End If
@@ -1070,37 +1066,37 @@ Public Module FunzioniWS
                 idCliente = MyValInt(GetFieldNull(dt.Rows(0)("F_CODCLI"), 0))
             End If
 
-            f1 = " UPDATE CLIENT SET "
+            sql = " UPDATE CLIENT SET "
             If cus.IsIndividual Then
-                f1 = f1 & " F___NOME = " & cp_ToStr("T", cus.FirstName, 40)
-                f1 = f1 & " , F_COGNOM = " & cp_ToStr("T", cus.LastName, 40)
+                sql = sql & " F___NOME = " & cp_ToStr("T", cus.FirstName, 40)
+                sql = sql & " , F_COGNOM = " & cp_ToStr("T", cus.LastName, 40)
                 ' For individuals F_RAGSOC is "LastName FirstName" cut to 40 characters, e.g.
                 ' LastName "A" and FirstName "B" give "A B".
-                f1 = f1 & " , F_RAGSOC = " & cp_ToStr("T", cus.LastName & " " & cus.FirstName, 40)
+                sql = sql & " , F_RAGSOC = " & cp_ToStr("T", cus.LastName & " " & cus.FirstName, 40)
             Else
-                f1 = f1 & " F_RAGSOC = " & cp_ToStr("T", cus.LastName, 40)
+                sql = sql & " F_RAGSOC = " & cp_ToStr("T", cus.LastName, 40)
             End If
 
-            f1 = f1 & " , F_VIACLI = " & cp_ToStr("T", cus.Address, 40)
-            f1 = f1 & " , F_CITTAC = " & cp_ToStr("T", cus.City, 40)
-            f1 = f1 & " , F_CAPCLI = " & cp_ToStr("T", cus.Zip, 5)
-            f1 = f1 & " , F_PROCLI = " & cp_ToStr("T", cus.Province, 2)
-            f1 = f1 & " , F_PARIVA = " & cp_ToStr("T", cus.VatCode, 16)
-            f1 = f1 & " , F_TELEFO = " & cp_ToStr("T", cus.PhoneNumber, 50)
-            f1 = f1 & " , F_NUMFAX = " & cp_ToStr("T", cus.FaxNumber, 50)
-            f1 = f1 & " , F_CELLUL = " & cp_ToStr("T", cus.MobileNumber, 50)
-            f1 = f1 & " , F__EMAIL = " & cp_ToStr("T", cus.eMail, 255)
-            f1 = f1 & " , F_LUONAS = " & cp_ToStr("T", cus.BirthPlace, 50)
-            f1 = f1 & " , F_DATNAS = " & cp_ToStr("D", cus.BirthDate, 0)
-            f1 = f1 & " , F_CODFIS = " & cp_ToStr("T", cus.FiscalCode, 16)
-            f1 = f1 & " , F_PRIVATO = " & cp_ToStr("L", cus.IsIndividual, 0)
+            sql = sql & " , F_VIACLI = " & cp_ToStr("T", cus.Address, 40)
+            sql = sql & " , F_CITTAC = " & cp_ToStr("T", cus.City, 40)
+            sql = sql & " , F_CAPCLI = " & cp_ToStr("T", cus.Zip, 5)
+            sql = sql & " , F_PROCLI = " & cp_ToStr("T", cus.Province, 2)
+            sql = sql & " , F_PARIVA = " & cp_ToStr("T", cus.VatCode, 16)
+            sql = sql & " , F_TELEFO = " & cp_ToStr("T", cus.PhoneNumber, 50)
+            sql = sql & " , F_NUMFAX = " & cp_ToStr("T", cus.FaxNumber, 50)
+            sql = sql & " , F_CELLUL = " & cp_ToStr("T", cus.MobileNumber, 50)
+            sql = sql & " , F__EMAIL = " & cp_ToStr("T", cus.eMail, 255)
+            sql = sql & " , F_LUONAS = " & cp_ToStr("T", cus.BirthPlace, 50)
+            sql = sql & " , F_DATNAS = " & cp_ToStr("D", cus.BirthDate, 0)
+            sql = sql & " , F_CODFIS = " & cp_ToStr("T", cus.FiscalCode, 16)
+            sql = sql & " , F_PRIVATO = " & cp_ToStr("L", cus.IsIndividual, 0)
             ' The service holds privacy as the opposite sign of the local flag; negating here
             ' reverses the negation done on upload.
-            f1 = f1 & " , F_PRIVACY = " & cp_ToStr("N", cus.Privacy * -1, 0)
-            f1 = f1 & " , F___ESUP = " & cp_ToStr("D", Now, 0)
-            f1 = f1 & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
+            sql = sql & " , F_PRIVACY = " & cp_ToStr("N", cus.Privacy * -1, 0)
+            sql = sql & " , F___ESUP = " & cp_ToStr("D", Now, 0)
+            sql = sql & " WHERE F_CODCLI = " & cp_ToStr("N", idCliente, 0)
 
-            If EseguiSQL(f1, NFILE_Tabelle) > 0 Then
+            If EseguiSQL(sql, NFILE_Tabelle) > 0 Then
                 Logga("Cliente " & idCliente & " ricevuto correttamente", LogType.Info)
             Else
                 If insertNew Then CancellaCliente(idCliente)
@@ -1158,10 +1154,10 @@ Public Module FunzioniWS
     ''' </summary>
     Private Function PraticaRicevi(dos As BRINENOR.DMS.WincarClient.DMS.DossierWCDTO) As Boolean
 
-        Dim vv As VatValues = VatValues.GetDefaultValues()
+        Dim defaultVat As VatValues = VatValues.GetDefaultValues()
         Dim id As Integer = 0
 
-        Dim f1 As String = String.Empty
+        Dim sql As String = String.Empty
 
         Dim insertNew As Boolean = False
         If dos.EServiceId = 0 Then
@@ -1179,26 +1175,26 @@ Public Module FunzioniWS
 
                 ' New dossiers get fixed defaults (Euro, S, S, ID_SERVIZ 1) and F___ESTR true. A
                 ' companion PRATICA2 row is added next.
-                f1 = " INSERT INTO CARVEI ( F_NUMPRA, F___ESID, F_VALUTA, F_STAPRE, F_STAGRA, ID_SERVIZ , F___ESTR ) VALUES ( "
-                f1 = f1 & cp_ToStr("N", id, 0)
-                f1 = f1 & " , " & cp_ToStr("N", dos.EServiceId, 0)
-                f1 = f1 & " , " & cp_ToStr("T", "Euro", 0)
-                f1 = f1 & " , " & cp_ToStr("T", "S", 0)
-                f1 = f1 & " , " & cp_ToStr("T", "S", 0)
-                f1 = f1 & " , " & cp_ToStr("N", 1, 0)
-                f1 = f1 & " , " & cp_ToStr("L", True, 0)
-                f1 = f1 & " ) "
+                sql = " INSERT INTO CARVEI ( F_NUMPRA, F___ESID, F_VALUTA, F_STAPRE, F_STAGRA, ID_SERVIZ , F___ESTR ) VALUES ( "
+                sql = sql & cp_ToStr("N", id, 0)
+                sql = sql & " , " & cp_ToStr("N", dos.EServiceId, 0)
+                sql = sql & " , " & cp_ToStr("T", "Euro", 0)
+                sql = sql & " , " & cp_ToStr("T", "S", 0)
+                sql = sql & " , " & cp_ToStr("T", "S", 0)
+                sql = sql & " , " & cp_ToStr("N", 1, 0)
+                sql = sql & " , " & cp_ToStr("L", True, 0)
+                sql = sql & " ) "
 
-                If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                     Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                     Return False
                 End If
 
-                f1 = " INSERT INTO PRATICA2 (F_NUMPRA) VALUES ( "
-                f1 = f1 & cp_ToStr("N", id, 0)
-                f1 = f1 & " ) "
+                sql = " INSERT INTO PRATICA2 (F_NUMPRA) VALUES ( "
+                sql = sql & cp_ToStr("N", id, 0)
+                sql = sql & " ) "
 
-                If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                     Logga("Errore scrittura in PRATICA2 " & dos.EServiceId, LogType.Error)
                     Return False
                 End If
@@ -1210,11 +1206,11 @@ Public Module FunzioniWS
                 ' An existing dossier may lack its PRATICA2 row; it is created here before the
                 ' update.
                 If dt.Rows.Count = 0 OrElse CInt(dt.Rows(0)(0)) = 0 Then
-                    f1 = " INSERT INTO PRATICA2 (F_NUMPRA) VALUES ( "
-                    f1 = f1 & cp_ToStr("N", id, 0)
-                    f1 = f1 & " ) "
+                    sql = " INSERT INTO PRATICA2 (F_NUMPRA) VALUES ( "
+                    sql = sql & cp_ToStr("N", id, 0)
+                    sql = sql & " ) "
 
-                    If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                    If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                         Logga("Errore scrittura in PRATICA2 " & dos.EServiceId, LogType.Error)
                         Return False
                     End If
@@ -1242,21 +1238,21 @@ Public Module FunzioniWS
                 Return False
             End If
 
-            f1 = " UPDATE CARVEI SET "
+            sql = " UPDATE CARVEI SET "
 
             ' Stamping F___ESUP keeps the downloaded dossier out of the upload batch in
             ' PraticheInvia, which selects only rows with F___ESUP NULL.
-            f1 = f1 & " F___ESUP=" & cp_ToStr("D", Now, 0)
+            sql = sql & " F___ESUP=" & cp_ToStr("D", Now, 0)
             ' F___ESTR is forced true so the dossier stays eligible for later uploads and for the
             ' check above on the next download.
-            f1 = f1 & " , F___ESTR=" & cp_ToStr("L", True, 0)
-            f1 = f1 & " , F___ESNC=" & cp_ToStr("N", dos.NumeroCommessaSRV, 0)
-            f1 = f1 & " , F___ESWC=" & cp_ToStr("N", dos.Id, 0)
+            sql = sql & " , F___ESTR=" & cp_ToStr("L", True, 0)
+            sql = sql & " , F___ESNC=" & cp_ToStr("N", dos.NumeroCommessaSRV, 0)
+            sql = sql & " , F___ESWC=" & cp_ToStr("N", dos.Id, 0)
 
             Dim dtClientePratica As DataTable = Funzioni.ApriDataTable("SELECT * FROM CLIENT WHERE F___ESID = " & dos.Cliente.EServiceId, NFILE_Tabelle)
             Using dtClientePratica
                 If dtClientePratica.Rows.Count > 0 Then
-                    f1 = f1 & " , F_CODCLI = " & cp_ToStr("N", dtClientePratica.Rows(0)("F_CODCLI"), 0)
+                    sql = sql & " , F_CODCLI = " & cp_ToStr("N", dtClientePratica.Rows(0)("F_CODCLI"), 0)
                 Else
                     'errore!!!!
                     ScriviLogESDL(-1, "EserviceId non presente sul cliente della pratica", id)
@@ -1266,105 +1262,105 @@ Public Module FunzioniWS
                 End If
             End Using
 
-            Dim s1 As String = String.Empty
+            Dim nome As String = String.Empty
 
-            Dim s2 As String = String.Empty
+            Dim cognome As String = String.Empty
 
             If Not String.IsNullOrEmpty(dos.Cliente.FirstName) AndAlso Not String.Equals(dos.Cliente.FirstName.Trim, "") Then
-                s1 = dos.Cliente.FirstName.Trim
+                nome = dos.Cliente.FirstName.Trim
             End If
             If Not String.IsNullOrEmpty(dos.Cliente.LastName) AndAlso Not String.Equals(dos.Cliente.LastName.Trim, "") Then
-                s2 = dos.Cliente.LastName.Trim
+                cognome = dos.Cliente.LastName.Trim
             End If
 
             Dim ragSociale As String
 
-            If Not String.IsNullOrEmpty(s1) Then
+            If Not String.IsNullOrEmpty(nome) Then
                 ' F_RAGSOC is "LastName FirstName", or just LastName when no first name is given,
                 ' cut to 30 characters.
-                ragSociale = String.Format("{0} {1}", s2, s1)
+                ragSociale = String.Format("{0} {1}", cognome, nome)
             Else
-                ragSociale = s2
+                ragSociale = cognome
             End If
 
-            f1 = f1 & " , F_RAGSOC = " & cp_ToStr("T", ragSociale, 30)
-            f1 = f1 & " , F_VIACLI = " & cp_ToStr("T", dos.Cliente.Address, 30)
-            f1 = f1 & " , F_CITTAC = " & cp_ToStr("T", dos.Cliente.City, 30)
-            f1 = f1 & " , F_CAPCLI = " & cp_ToStr("T", dos.Cliente.Zip, 5)
-            f1 = f1 & " , F_PROCLI = " & cp_ToStr("T", dos.Cliente.Province, 2)
-            f1 = f1 & " , F_PARIVA = " & cp_ToStr("T", dos.Cliente.VatCode, 16)
-            f1 = f1 & " , F_TELEFO = " & cp_ToStr("T", dos.Cliente.PhoneNumber, 30)
-            f1 = f1 & " , F_CELLUL = " & cp_ToStr("T", dos.Cliente.MobileNumber, 50)
-            f1 = f1 & " , F_CODFIS = " & cp_ToStr("T", dos.Cliente.FiscalCode, 16)
-            f1 = f1 & " , F_DEASCL = " & cp_ToStr("T", dos.DescrizioneCompagnia, 25)
-            f1 = f1 & " , F_AGECLI = " & cp_ToStr("T", dos.DescrizioneAgenzia, 20)
-            f1 = f1 & " , F_NUMPOL = " & cp_ToStr("T", dos.NumeroPolizzaAssicurato, 20)
-            f1 = f1 & " , F_DEASCO = " & cp_ToStr("T", dos.DescrizioneCompagniaControparte, 25)
-            f1 = f1 & " , F_ACCETT = " & cp_ToStr("D", dos.DataAccettazione, 0)
-            f1 = f1 & " , F_GES_VETCAR = " & cp_ToStr("D", dos.DataEntrataVeicolo, 0)
-            f1 = f1 & " , F_DATACA = " & cp_ToStr("D", dos.DataIncarico, 10)
-            f1 = f1 & " , F_GES_INILAV = " & cp_ToStr("D", dos.DataInizioLavori, 0)
-            f1 = f1 & " , F_DTPRCO = " & cp_ToStr("D", dos.DataPrevCons, 10)
-            f1 = f1 & " , F_GES_INVPRE = " & cp_ToStr("D", dos.DataRichAut, 0)
-            f1 = f1 & " , F_DARICO = " & cp_ToStr("D", dos.DataRiconsegna, 0)
-            f1 = f1 & " , F_DATASI = " & cp_ToStr("D", dos.DataSinistro, 0)
-            f1 = f1 & " , F_GES_ENDLAV = " & cp_ToStr("D", dos.DataTermineLav, 0)
-            f1 = f1 & " , F_DATAUT = " & cp_ToStr("D", dos.DataAut, 0)
-            f1 = f1 & " , F_DATNEG = " & cp_ToStr("D", dos.DataAutNegata, 0)
-            f1 = f1 & " , F_FUEL = " & cp_ToStr("N", dos.Vehicle.FuelLevelPerc, 0)
-            f1 = f1 & " , F_KIMVEI = " & cp_ToStr("T", dos.Vehicle.Km, 10)
-            f1 = f1 & " , F_DASKVE = " & cp_ToStr("D", dos.Vehicle.LastRevisionDate, 0)
-            f1 = f1 & " , F_CODMAR = " & cp_ToStr("N", dos.Vehicle.MakeCode, 0)
-            f1 = f1 & " , F_DESMAR = " & cp_ToStr("T", dos.Vehicle.MakeDes, 30)
-            f1 = f1 & " , F_CODMOD = " & cp_ToStr("N", dos.Vehicle.ModelCode, 0)
-            f1 = f1 & " , F_DESMOD = " & cp_ToStr("T", dos.Vehicle.ModelDes, 70)
-            f1 = f1 & " , F_PROPRO = " & cp_ToStr("T", dos.Vehicle.MVS, 30)
-            f1 = f1 & " , F_DESCOL = " & cp_ToStr("T", dos.Vehicle.PaintColor, 20)
-            f1 = f1 & " , F_TIPOVE = " & cp_ToStr("T", ConvertPaintType2XML(dos.Vehicle.PaintType), 0)
-            f1 = f1 & " , F_TARGAV = " & cp_ToStr("T", dos.Vehicle.Plate, 10)
-            f1 = f1 & " , F_DATIMM = " & cp_ToStr("D", dos.Vehicle.RegistrationDate, 0)
-            f1 = f1 & " , F_CODVEI = " & cp_ToStr("N", dos.Vehicle.TypeCode, 0)
-            f1 = f1 & " , F_GOMME = " & cp_ToStr("T", dos.Pneumatici, 3)
-            f1 = f1 & " , F_CODVER = " & cp_ToStr("N", dos.Vehicle.VersionCode, 0)
-            f1 = f1 & " , F_DESVER = " & cp_ToStr("T", dos.Vehicle.VersionDes, 70)
-            f1 = f1 & " , F_TELAIO = " & cp_ToStr("T", dos.Vehicle.VinNumber, 25)
-            f1 = f1 & " , F_IMPACC = " & cp_ToStr("V", dos.ImportoConcordato, 0)
-            f1 = f1 & " , F_RICHIE = " & cp_ToStr("V", dos.ImportoRichiesto, 0)
-            f1 = f1 & " , F_NUMSIN = " & cp_ToStr("T", dos.NumeroSinistro, 20)
-            f1 = f1 & " , F_VALASS = " & cp_ToStr("V", dos.ValoreAssicurato, 0)
-            f1 = f1 & " , F_PREANT = " & cp_ToStr("V", dos.ValoreCommerciale, 0)
-            f1 = f1 & " , F_VALNUO = " & cp_ToStr("V", dos.ValoreNuovo, 0)
-            f1 = f1 & " , F_PREREL = " & cp_ToStr("V", dos.ValoreRelitto, 0)
-            f1 = f1 & " , F_AUTRIP = " & cp_ToStr("T", dos.Estimate.AuthorizationNumber, 20)
+            sql = sql & " , F_RAGSOC = " & cp_ToStr("T", ragSociale, 30)
+            sql = sql & " , F_VIACLI = " & cp_ToStr("T", dos.Cliente.Address, 30)
+            sql = sql & " , F_CITTAC = " & cp_ToStr("T", dos.Cliente.City, 30)
+            sql = sql & " , F_CAPCLI = " & cp_ToStr("T", dos.Cliente.Zip, 5)
+            sql = sql & " , F_PROCLI = " & cp_ToStr("T", dos.Cliente.Province, 2)
+            sql = sql & " , F_PARIVA = " & cp_ToStr("T", dos.Cliente.VatCode, 16)
+            sql = sql & " , F_TELEFO = " & cp_ToStr("T", dos.Cliente.PhoneNumber, 30)
+            sql = sql & " , F_CELLUL = " & cp_ToStr("T", dos.Cliente.MobileNumber, 50)
+            sql = sql & " , F_CODFIS = " & cp_ToStr("T", dos.Cliente.FiscalCode, 16)
+            sql = sql & " , F_DEASCL = " & cp_ToStr("T", dos.DescrizioneCompagnia, 25)
+            sql = sql & " , F_AGECLI = " & cp_ToStr("T", dos.DescrizioneAgenzia, 20)
+            sql = sql & " , F_NUMPOL = " & cp_ToStr("T", dos.NumeroPolizzaAssicurato, 20)
+            sql = sql & " , F_DEASCO = " & cp_ToStr("T", dos.DescrizioneCompagniaControparte, 25)
+            sql = sql & " , F_ACCETT = " & cp_ToStr("D", dos.DataAccettazione, 0)
+            sql = sql & " , F_GES_VETCAR = " & cp_ToStr("D", dos.DataEntrataVeicolo, 0)
+            sql = sql & " , F_DATACA = " & cp_ToStr("D", dos.DataIncarico, 10)
+            sql = sql & " , F_GES_INILAV = " & cp_ToStr("D", dos.DataInizioLavori, 0)
+            sql = sql & " , F_DTPRCO = " & cp_ToStr("D", dos.DataPrevCons, 10)
+            sql = sql & " , F_GES_INVPRE = " & cp_ToStr("D", dos.DataRichAut, 0)
+            sql = sql & " , F_DARICO = " & cp_ToStr("D", dos.DataRiconsegna, 0)
+            sql = sql & " , F_DATASI = " & cp_ToStr("D", dos.DataSinistro, 0)
+            sql = sql & " , F_GES_ENDLAV = " & cp_ToStr("D", dos.DataTermineLav, 0)
+            sql = sql & " , F_DATAUT = " & cp_ToStr("D", dos.DataAut, 0)
+            sql = sql & " , F_DATNEG = " & cp_ToStr("D", dos.DataAutNegata, 0)
+            sql = sql & " , F_FUEL = " & cp_ToStr("N", dos.Vehicle.FuelLevelPerc, 0)
+            sql = sql & " , F_KIMVEI = " & cp_ToStr("T", dos.Vehicle.Km, 10)
+            sql = sql & " , F_DASKVE = " & cp_ToStr("D", dos.Vehicle.LastRevisionDate, 0)
+            sql = sql & " , F_CODMAR = " & cp_ToStr("N", dos.Vehicle.MakeCode, 0)
+            sql = sql & " , F_DESMAR = " & cp_ToStr("T", dos.Vehicle.MakeDes, 30)
+            sql = sql & " , F_CODMOD = " & cp_ToStr("N", dos.Vehicle.ModelCode, 0)
+            sql = sql & " , F_DESMOD = " & cp_ToStr("T", dos.Vehicle.ModelDes, 70)
+            sql = sql & " , F_PROPRO = " & cp_ToStr("T", dos.Vehicle.MVS, 30)
+            sql = sql & " , F_DESCOL = " & cp_ToStr("T", dos.Vehicle.PaintColor, 20)
+            sql = sql & " , F_TIPOVE = " & cp_ToStr("T", ConvertPaintType2XML(dos.Vehicle.PaintType), 0)
+            sql = sql & " , F_TARGAV = " & cp_ToStr("T", dos.Vehicle.Plate, 10)
+            sql = sql & " , F_DATIMM = " & cp_ToStr("D", dos.Vehicle.RegistrationDate, 0)
+            sql = sql & " , F_CODVEI = " & cp_ToStr("N", dos.Vehicle.TypeCode, 0)
+            sql = sql & " , F_GOMME = " & cp_ToStr("T", dos.Pneumatici, 3)
+            sql = sql & " , F_CODVER = " & cp_ToStr("N", dos.Vehicle.VersionCode, 0)
+            sql = sql & " , F_DESVER = " & cp_ToStr("T", dos.Vehicle.VersionDes, 70)
+            sql = sql & " , F_TELAIO = " & cp_ToStr("T", dos.Vehicle.VinNumber, 25)
+            sql = sql & " , F_IMPACC = " & cp_ToStr("V", dos.ImportoConcordato, 0)
+            sql = sql & " , F_RICHIE = " & cp_ToStr("V", dos.ImportoRichiesto, 0)
+            sql = sql & " , F_NUMSIN = " & cp_ToStr("T", dos.NumeroSinistro, 20)
+            sql = sql & " , F_VALASS = " & cp_ToStr("V", dos.ValoreAssicurato, 0)
+            sql = sql & " , F_PREANT = " & cp_ToStr("V", dos.ValoreCommerciale, 0)
+            sql = sql & " , F_VALNUO = " & cp_ToStr("V", dos.ValoreNuovo, 0)
+            sql = sql & " , F_PREREL = " & cp_ToStr("V", dos.ValoreRelitto, 0)
+            sql = sql & " , F_AUTRIP = " & cp_ToStr("T", dos.Estimate.AuthorizationNumber, 20)
 
             ' Reverse of the upload mapping. Any unlisted service state is stored as Preventivo,
             ' while unlisted local states are uploaded as Accettato.
             Select Case dos.WorkOrderStatus
                 Case WorkOrderStatus.Prenotato
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Aperta)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Aperta)
                 Case WorkOrderStatus.Preventivo
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Preventivo)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Preventivo)
                 Case WorkOrderStatus.Consegnato
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Consegnata)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Consegnata)
                 Case WorkOrderStatus.InConsegna
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.InConsegna)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.InConsegna)
                 Case WorkOrderStatus.Inlavorazione
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Lavorazione)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Lavorazione)
                 Case WorkOrderStatus.Accettato
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Accettazione)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Accettazione)
                 Case WorkOrderStatus.DaCollaudare
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.DaCollaudare)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.DaCollaudare)
                 ' An unknown service state falls back to Preventivo.
                 Case Else
-                    f1 = f1 & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Preventivo)
+                    sql = sql & " , F_CHIUS2 = " & CStr(enums.WinCarStatoPratica.Preventivo)
             End Select
 
             ' Type 1 becomes "M" and any other value "C", the reverse of the 1/2 values set on
             ' upload.
             If dos.IdTipoPratica = 1 Then
-                f1 = f1 & " , F_TPREVE = " & cp_ToStr("T", "M", 0)
+                sql = sql & " , F_TPREVE = " & cp_ToStr("T", "M", 0)
             Else
-                f1 = f1 & " , F_TPREVE = " & cp_ToStr("T", "C", 0)
+                sql = sql & " , F_TPREVE = " & cp_ToStr("T", "C", 0)
             End If
 
 
@@ -1379,13 +1375,13 @@ Public Module FunzioniWS
 
             'gestione intermediario
             If authorName.Trim.Length > 0 Then
-                f1 = f1 & " , F_CANALI = " & cp_ToStr("T", authorName, 0)
+                sql = sql & " , F_CANALI = " & cp_ToStr("T", authorName, 0)
             Else
-                f1 = f1 & " , F_CANALI = " & cp_ToStr("T", "Nessuna", 0)
+                sql = sql & " , F_CANALI = " & cp_ToStr("T", "Nessuna", 0)
             End If
-            f1 = f1 & " WHERE F_NUMPRA = " & cp_ToStr("N", id, 0)
+            sql = sql & " WHERE F_NUMPRA = " & cp_ToStr("N", id, 0)
 
-            If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+            If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                 Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                 If insertNew Then CancellaPratica(id)
                 Return False
@@ -1397,81 +1393,81 @@ Public Module FunzioniWS
             ' UPDATE below always finds a row.
             If dtTesPre.Rows.Count = 0 Then
 
-                f1 = " INSERT INTO TESPRE ( ID_CODPRE, F_VALUTA, F_NUMPRE, F_CIVMAN, F_CIVRIC, F_CIVMAT, F_CIVVAR, F_IVAMAN, F_IVARIC, F_IVAMAT, F_IVAVAR) VALUES ( "
-                f1 = f1 & cp_ToStr("N", id, 0)
-                f1 = f1 & " , " & cp_ToStr("T", "Euro", 0)
-                f1 = f1 & " , " & cp_ToStr("N", 1, 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("N", vv.LabourVat.Key, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("N", vv.PartsVat.Key, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("N", vv.MaterialVat.Key, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("N", vv.VariousVat.Key, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("V", vv.LabourVat.Value, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("V", vv.PartsVat.Value, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("V", vv.MaterialVat.Value, 0), 0)
-                f1 = f1 & " , " & GetFieldNull(cp_ToStr("V", vv.VariousVat.Value, 0), 0)
+                sql = " INSERT INTO TESPRE ( ID_CODPRE, F_VALUTA, F_NUMPRE, F_CIVMAN, F_CIVRIC, F_CIVMAT, F_CIVVAR, F_IVAMAN, F_IVARIC, F_IVAMAT, F_IVAVAR) VALUES ( "
+                sql = sql & cp_ToStr("N", id, 0)
+                sql = sql & " , " & cp_ToStr("T", "Euro", 0)
+                sql = sql & " , " & cp_ToStr("N", 1, 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("N", defaultVat.LabourVat.Key, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("N", defaultVat.PartsVat.Key, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("N", defaultVat.MaterialVat.Key, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("N", defaultVat.VariousVat.Key, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("V", defaultVat.LabourVat.Value, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("V", defaultVat.PartsVat.Value, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("V", defaultVat.MaterialVat.Value, 0), 0)
+                sql = sql & " , " & GetFieldNull(cp_ToStr("V", defaultVat.VariousVat.Value, 0), 0)
 
-                f1 = f1 & " ) "
+                sql = sql & " ) "
 
-                If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                     Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                     If insertNew Then CancellaPratica(id)
                     Return False
                 End If
             End If
 
-            f1 = " UPDATE TESPRE SET "
-            f1 = f1 & " F_COSTOR=" & cp_ToStr("V", dos.Estimate.BodyShopLabourHourCost, 0)
-            f1 = f1 & " , F_COMPLE=" & cp_ToStr("V", dos.Estimate.Completion, 0)
-            f1 = f1 & " , F_FINITU=" & cp_ToStr("V", dos.Estimate.FinishingPerc, 0)
-            f1 = f1 & " , F_PERRIF=" & cp_ToStr("V", dos.Estimate.GarbageDisposalPerc, 0)
+            sql = " UPDATE TESPRE SET "
+            sql = sql & " F_COSTOR=" & cp_ToStr("V", dos.Estimate.BodyShopLabourHourCost, 0)
+            sql = sql & " , F_COMPLE=" & cp_ToStr("V", dos.Estimate.Completion, 0)
+            sql = sql & " , F_FINITU=" & cp_ToStr("V", dos.Estimate.FinishingPerc, 0)
+            sql = sql & " , F_PERRIF=" & cp_ToStr("V", dos.Estimate.GarbageDisposalPerc, 0)
 
             ' All four VAT code/rate pairs (labour, parts, materials, various) are overwritten
             ' with the labour VAT received, replacing the defaults written when the header was
             ' created.
             Dim labVat As KeyValuePair(Of Integer, Double) = VatValues.GetConcreteVatValue(dos.Estimate.LabourVatPerc)
-            f1 = f1 & " , F_CIVMAN=" & cp_ToStr("N", labVat.Key, 0)
-            f1 = f1 & " , F_IVAMAN=" & cp_ToStr("V", labVat.Value, 0)
-            f1 = f1 & " , F_CIVRIC=" & cp_ToStr("N", labVat.Key, 0)
-            f1 = f1 & " , F_IVARIC=" & cp_ToStr("V", labVat.Value, 0)
-            f1 = f1 & " , F_CIVMAT=" & cp_ToStr("N", labVat.Key, 0)
-            f1 = f1 & " , F_IVAMAT=" & cp_ToStr("V", labVat.Value, 0)
-            f1 = f1 & " , F_CIVVAR=" & cp_ToStr("N", labVat.Key, 0)
-            f1 = f1 & " , F_IVAVAR=" & cp_ToStr("V", labVat.Value, 0)
+            sql = sql & " , F_CIVMAN=" & cp_ToStr("N", labVat.Key, 0)
+            sql = sql & " , F_IVAMAN=" & cp_ToStr("V", labVat.Value, 0)
+            sql = sql & " , F_CIVRIC=" & cp_ToStr("N", labVat.Key, 0)
+            sql = sql & " , F_IVARIC=" & cp_ToStr("V", labVat.Value, 0)
+            sql = sql & " , F_CIVMAT=" & cp_ToStr("N", labVat.Key, 0)
+            sql = sql & " , F_IVAMAT=" & cp_ToStr("V", labVat.Value, 0)
+            sql = sql & " , F_CIVVAR=" & cp_ToStr("N", labVat.Key, 0)
+            sql = sql & " , F_IVAVAR=" & cp_ToStr("V", labVat.Value, 0)
 
 
-            f1 = f1 & " , F_TOTMAT=" & cp_ToStr("V", dos.Estimate.MaterialAmount, 0)
-            f1 = f1 & " , F_MATAUT=" & cp_ToStr("L", dos.Estimate.MaterialAutomaticCalculate, 0)
-            f1 = f1 & " , F_MATCON=" & cp_ToStr("V", dos.Estimate.MaterialHourAmountRif, 0)
-            f1 = f1 & " , F_IIVAMAT=" & cp_ToStr("V", dos.Estimate.MaterialVatAmount, 0)
+            sql = sql & " , F_TOTMAT=" & cp_ToStr("V", dos.Estimate.MaterialAmount, 0)
+            sql = sql & " , F_MATAUT=" & cp_ToStr("L", dos.Estimate.MaterialAutomaticCalculate, 0)
+            sql = sql & " , F_MATCON=" & cp_ToStr("V", dos.Estimate.MaterialHourAmountRif, 0)
+            sql = sql & " , F_IIVAMAT=" & cp_ToStr("V", dos.Estimate.MaterialVatAmount, 0)
 
-            f1 = f1 & " , F_COSTO2=" & cp_ToStr("V", dos.Estimate.MechanicalHourCost, 0)
-            f1 = f1 & " , F_NOTE=" & cp_ToStr("T", dos.Estimate.Notes, 0)
+            sql = sql & " , F_COSTO2=" & cp_ToStr("V", dos.Estimate.MechanicalHourCost, 0)
+            sql = sql & " , F_NOTE=" & cp_ToStr("T", dos.Estimate.Notes, 0)
 
-            f1 = f1 & " , F_SUPPLE=" & cp_ToStr("V", dos.Estimate.SupplementPerc, 0)
+            sql = sql & " , F_SUPPLE=" & cp_ToStr("V", dos.Estimate.SupplementPerc, 0)
             ' F_TEMANC is derived from the time alone: any positive TempoDime sets it.
-            f1 = f1 & " , F_TEMANC = " & cp_ToStr("L", dos.Estimate.TempoDime > 0, 0)
+            sql = sql & " , F_TEMANC = " & cp_ToStr("L", dos.Estimate.TempoDime > 0, 0)
 
             ' A template time with no anchoring code is treated as 209572, so it is stored as "S".
             If dos.Estimate.TempoDime > 0 And dos.Estimate.AncoraggioDime = 0 Then dos.Estimate.AncoraggioDime = 209572
             Select Case dos.Estimate.AncoraggioDime
                 Case 209572
-                    f1 = f1 & " , F_TIPOAN = " & cp_ToStr("T", "S", 0)
+                    sql = sql & " , F_TIPOAN = " & cp_ToStr("T", "S", 0)
                 Case 209569
-                    f1 = f1 & " , F_TIPOAN = " & cp_ToStr("T", "A", 0)
+                    sql = sql & " , F_TIPOAN = " & cp_ToStr("T", "A", 0)
                 Case 209570
-                    f1 = f1 & " , F_TIPOAN = " & cp_ToStr("T", "P", 0)
+                    sql = sql & " , F_TIPOAN = " & cp_ToStr("T", "P", 0)
                 Case 209571
-                    f1 = f1 & " , F_TIPOAN = " & cp_ToStr("T", "T", 0)
+                    sql = sql & " , F_TIPOAN = " & cp_ToStr("T", "T", 0)
                 Case Else
-                    f1 = f1 & " , F_TIPOAN = " & cp_ToStr("T", "N", 0)
+                    sql = sql & " , F_TIPOAN = " & cp_ToStr("T", "N", 0)
             End Select
-            f1 = f1 & " , F_TEMDIM=" & cp_ToStr("V", dos.Estimate.TempoDime, 0)
-            f1 = f1 & " , F_NOLODI=" & cp_ToStr("V", dos.Estimate.CostoDime, 0)
-            f1 = f1 & " , F_DOMTAR= -1 "
+            sql = sql & " , F_TEMDIM=" & cp_ToStr("V", dos.Estimate.TempoDime, 0)
+            sql = sql & " , F_NOLODI=" & cp_ToStr("V", dos.Estimate.CostoDime, 0)
+            sql = sql & " , F_DOMTAR= -1 "
 
-            f1 = f1 & " WHERE ID_CODPRE = " & cp_ToStr("N", id, 0)
+            sql = sql & " WHERE ID_CODPRE = " & cp_ToStr("N", id, 0)
 
-            If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+            If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                 Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                 If insertNew Then CancellaPratica(id)
                 Return False
@@ -1493,22 +1489,22 @@ Public Module FunzioniWS
                 For Each inc As InconvenienceWCDTO In dos.Estimate.Inconveniences
                     incId = incId + 1
 
-                    f1 = " INSERT INTO INCONVENIENTI ( F_INC_NUMPRA "
-                    f1 = f1 & ",F_INC_INCOID,F_INC_DESCRI,F_INC_CHARGE"
-                    f1 = f1 & ",F_INC___TIPO,F_INC__IDDMS"
-                    f1 = f1 & " ) VALUES ( "
-                    f1 = f1 & CStr(id)
+                    sql = " INSERT INTO INCONVENIENTI ( F_INC_NUMPRA "
+                    sql = sql & ",F_INC_INCOID,F_INC_DESCRI,F_INC_CHARGE"
+                    sql = sql & ",F_INC___TIPO,F_INC__IDDMS"
+                    sql = sql & " ) VALUES ( "
+                    sql = sql & CStr(id)
                     ' Local inconvenience ids are renumbered 1..n in service order; the service's
                     ' own Id is kept in F_INC__IDDMS.
                     inc.IdWincar = incId
-                    f1 = f1 & " , " & cp_ToStr("N", inc.IdWincar, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", inc.Description, 250)
-                    f1 = f1 & " , " & cp_ToStr("T", inc.Chargeable, 1)
-                    f1 = f1 & " , " & cp_ToStr("T", inc.InconvenienceType, 1)
-                    f1 = f1 & " , " & cp_ToStr("N", inc.Id, 1)
-                    f1 = f1 & " ) "
+                    sql = sql & " , " & cp_ToStr("N", inc.IdWincar, 0)
+                    sql = sql & " , " & cp_ToStr("T", inc.Description, 250)
+                    sql = sql & " , " & cp_ToStr("T", inc.Chargeable, 1)
+                    sql = sql & " , " & cp_ToStr("T", inc.InconvenienceType, 1)
+                    sql = sql & " , " & cp_ToStr("N", inc.Id, 1)
+                    sql = sql & " ) "
 
-                    If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                    If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                         Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                         If insertNew Then CancellaPratica(id)
                         Return False
@@ -1529,7 +1525,7 @@ Public Module FunzioniWS
                 Dim ordine As Integer = 0
                 For Each det As DamageEstimateDetailWCDTO In dos.Estimate.Detail
 
-                    f1 = ""
+                    sql = ""
 
                     ' F_ORDINE is renumbered 1..n in the order received; det.Order is not read.
                     ordine = ordine + 1
@@ -1540,35 +1536,35 @@ Public Module FunzioniWS
                         f_incoid = listaInconvenienti.Item(det.IdLamentato)
                     End If
 
-                    f1 = " INSERT INTO RIGPRE ( ID_CODPRE "
-                    f1 = f1 & ",F_NUMPRE,F_ORDINE,F_CODAGR,F_NUMAUT"
-                    f1 = f1 & ",F_CODGUI,F_DANNLA,F_DANNSR,F_DANNVE"
-                    f1 = f1 & ",F_DESART,F_CODDIZ,F_SCONTO,F_INCOID"
-                    f1 = f1 & ",F___NOTA,F_CITFON,F_PREZZO,F_QUANTI"
-                    f1 = f1 & ",F_DESSIN,F_TEMPLA,F_TEMPME,F_TEMPSR"
-                    f1 = f1 & ",F_TEMPVE,F___TIPO,F_TIPRIC,F_VALUTA"
-                    f1 = f1 & ",F_STARIG,F_TIPRIG"
+                    sql = " INSERT INTO RIGPRE ( ID_CODPRE "
+                    sql = sql & ",F_NUMPRE,F_ORDINE,F_CODAGR,F_NUMAUT"
+                    sql = sql & ",F_CODGUI,F_DANNLA,F_DANNSR,F_DANNVE"
+                    sql = sql & ",F_DESART,F_CODDIZ,F_SCONTO,F_INCOID"
+                    sql = sql & ",F___NOTA,F_CITFON,F_PREZZO,F_QUANTI"
+                    sql = sql & ",F_DESSIN,F_TEMPLA,F_TEMPME,F_TEMPSR"
+                    sql = sql & ",F_TEMPVE,F___TIPO,F_TIPRIC,F_VALUTA"
+                    sql = sql & ",F_STARIG,F_TIPRIG"
 
-                    f1 = f1 & " ) VALUES ( "
+                    sql = sql & " ) VALUES ( "
 
-                    f1 = f1 & CStr(id)
-                    f1 = f1 & " , " & cp_ToStr("N", 1, 0)
-                    f1 = f1 & " , " & cp_ToStr("N", ordine, 0)
-                    f1 = f1 & " , " & cp_ToStr("N", det.AggregateCode, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", det.AuthorizationNumber, 20)
-                    f1 = f1 & " , " & cp_ToStr("T", det.DamageEstimateDetailGuid.ToString, 36)
-                    f1 = f1 & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageLA), 1)
-                    f1 = f1 & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageSR), 1)
-                    f1 = f1 & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageVE), 1)
-                    f1 = f1 & " , " & cp_ToStr("T", det.Description, 50)
-                    f1 = f1 & " , " & cp_ToStr("N", det.DictionaryCode, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", det.Discount1, 0)
-                    f1 = f1 & " , " & cp_ToStr("N", f_incoid, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", det.Notes, 0)
+                    sql = sql & CStr(id)
+                    sql = sql & " , " & cp_ToStr("N", 1, 0)
+                    sql = sql & " , " & cp_ToStr("N", ordine, 0)
+                    sql = sql & " , " & cp_ToStr("N", det.AggregateCode, 0)
+                    sql = sql & " , " & cp_ToStr("T", det.AuthorizationNumber, 20)
+                    sql = sql & " , " & cp_ToStr("T", det.DamageEstimateDetailGuid.ToString, 36)
+                    sql = sql & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageLA), 1)
+                    sql = sql & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageSR), 1)
+                    sql = sql & " , " & cp_ToStr("T", ConvertXML2Damage(det.DamageVE), 1)
+                    sql = sql & " , " & cp_ToStr("T", det.Description, 50)
+                    sql = sql & " , " & cp_ToStr("N", det.DictionaryCode, 0)
+                    sql = sql & " , " & cp_ToStr("V", det.Discount1, 0)
+                    sql = sql & " , " & cp_ToStr("N", f_incoid, 0)
+                    sql = sql & " , " & cp_ToStr("T", det.Notes, 0)
 
                     'Controllo Prefisso ricambi WY
                     Dim f_citfon As String = det.PartNumber.Trim
-                    Dim t As Boolean = False
+                    Dim codiceWY As Boolean = False
                     ' Make codes 1002, 1042, 1063 and 1133 are the same ones given a BrandFiat
                     ' value on upload. For them the code must pass RigoCodiceFiatWY and be at
                     ' least 7 characters. Other makes need RigoCodiceNonFiatWY and exactly 2
@@ -1576,63 +1572,63 @@ Public Module FunzioniWS
                     Select Case dos.Vehicle.MakeCode
                         Case 1002, 1042, 1063, 1133
 
-                            t = RigoCodiceFiatWY(f_citfon)
-                            If f_citfon.Length >= 7 AndAlso t Then
+                            codiceWY = RigoCodiceFiatWY(f_citfon)
+                            If f_citfon.Length >= 7 AndAlso codiceWY Then
                                 f_citfon = "#WY#" & f_citfon
                             End If
 
                         Case Else
 
-                            t = RigoCodiceNonFiatWY(f_citfon)
-                            If f_citfon.Length = 2 AndAlso t Then
+                            codiceWY = RigoCodiceNonFiatWY(f_citfon)
+                            If f_citfon.Length = 2 AndAlso codiceWY Then
                                 f_citfon = "#WY#" & f_citfon
                             End If
 
                     End Select
 
 
-                    f1 = f1 & " , " & cp_ToStr("T", f_citfon, 20)
-                    f1 = f1 & " , " & cp_ToStr("V", det.Price, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", det.Quantity, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", ConvertXML2Lato(det.Side), 1)
-                    f1 = f1 & " , " & cp_ToStr("V", det.TimeLA, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", det.TimeME, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", det.TimeSR, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", det.TimeVE, 0)
+                    sql = sql & " , " & cp_ToStr("T", f_citfon, 20)
+                    sql = sql & " , " & cp_ToStr("V", det.Price, 0)
+                    sql = sql & " , " & cp_ToStr("V", det.Quantity, 0)
+                    sql = sql & " , " & cp_ToStr("T", ConvertXML2Lato(det.Side), 1)
+                    sql = sql & " , " & cp_ToStr("V", det.TimeLA, 0)
+                    sql = sql & " , " & cp_ToStr("V", det.TimeME, 0)
+                    sql = sql & " , " & cp_ToStr("V", det.TimeSR, 0)
+                    sql = sql & " , " & cp_ToStr("V", det.TimeVE, 0)
                     ' The service's "G" is stored as "GA" and anything else as "RC"; upload maps
                     ' "GA" back to "G" and everything else to "C".
                     If det.Chargeable = "G" Then
-                        f1 = f1 & " , " & cp_ToStr("T", "GA", 0)
+                        sql = sql & " , " & cp_ToStr("T", "GA", 0)
                     Else
-                        f1 = f1 & " , " & cp_ToStr("T", "RC", 0)
+                        sql = sql & " , " & cp_ToStr("T", "RC", 0)
                     End If
-                    f1 = f1 & " , " & cp_ToStr("T", ConvertXML2RecordType(det.RecordType), 0)
-                    f1 = f1 & " , " & cp_ToStr("T", "Euro", 0)
+                    sql = sql & " , " & cp_ToStr("T", ConvertXML2RecordType(det.RecordType), 0)
+                    sql = sql & " , " & cp_ToStr("T", "Euro", 0)
 
                     Select Case det.RecordStatus
                         Case RecordStatus.[New]
-                            f1 = f1 & " , " & cp_ToStr("T", "A", 0)
+                            sql = sql & " , " & cp_ToStr("T", "A", 0)
                         Case RecordStatus.Modified
-                            f1 = f1 & " , " & cp_ToStr("T", "M", 0)
+                            sql = sql & " , " & cp_ToStr("T", "M", 0)
                         Case RecordStatus.Deleted
-                            f1 = f1 & " , " & cp_ToStr("T", "C", 0)
+                            sql = sql & " , " & cp_ToStr("T", "C", 0)
                         Case Else
-                            f1 = f1 & " , " & cp_ToStr("T", "", 0)
+                            sql = sql & " , " & cp_ToStr("T", "", 0)
                     End Select
 
                     ' F_TIPRIG follows the check result alone, so a code that passes the check but
                     ' fails the length test is marked "WY" without the prefix.
-                    If t Then
-                        f1 = f1 & " , " & cp_ToStr("T", "WY", 0)
+                    If codiceWY Then
+                        sql = sql & " , " & cp_ToStr("T", "WY", 0)
                     Else
-                        f1 = f1 & " , " & cp_ToStr("T", "", 0)
+                        sql = sql & " , " & cp_ToStr("T", "", 0)
                     End If
 
 
-                    f1 = f1 & " ) "
+                    sql = sql & " ) "
 
-                    If f1 <> "" Then
-                        If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                    If sql <> "" Then
+                        If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                             Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                             If insertNew Then CancellaPratica(id)
                             Return False
@@ -1645,24 +1641,24 @@ Public Module FunzioniWS
 
                     ordine = ordine + 1
 
-                    f1 = " INSERT INTO RIGPRE ( ID_CODPRE "
-                    f1 = f1 & ",F_NUMPRE,F_ORDINE,F_CODGUI,F_DESART"
-                    f1 = f1 & ",F_PREZZO,F_QUANTI,F___TIPO,F_TIPRIC"
-                    f1 = f1 & ",F_VALUTA"
-                    f1 = f1 & " ) VALUES ( "
-                    f1 = f1 & CStr(id)
-                    f1 = f1 & " , " & cp_ToStr("N", 1, 0)
-                    f1 = f1 & " , " & cp_ToStr("N", ordine, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", Guid.NewGuid.ToString, 36)
-                    f1 = f1 & " , " & cp_ToStr("T", "Smalt.Rifiuti (" & dos.Estimate.GarbageDisposalPerc & "%) su Imponibile Totale", 50)
-                    f1 = f1 & " , " & cp_ToStr("V", dos.Estimate.GarbageDisposalAmount, 0)
-                    f1 = f1 & " , " & cp_ToStr("V", 1, 0)
-                    f1 = f1 & " , " & cp_ToStr("T", "VC", 0)
-                    f1 = f1 & " , " & cp_ToStr("T", "S", 0)
-                    f1 = f1 & " , " & cp_ToStr("T", "Euro", 0)
-                    f1 = f1 & " ) "
+                    sql = " INSERT INTO RIGPRE ( ID_CODPRE "
+                    sql = sql & ",F_NUMPRE,F_ORDINE,F_CODGUI,F_DESART"
+                    sql = sql & ",F_PREZZO,F_QUANTI,F___TIPO,F_TIPRIC"
+                    sql = sql & ",F_VALUTA"
+                    sql = sql & " ) VALUES ( "
+                    sql = sql & CStr(id)
+                    sql = sql & " , " & cp_ToStr("N", 1, 0)
+                    sql = sql & " , " & cp_ToStr("N", ordine, 0)
+                    sql = sql & " , " & cp_ToStr("T", Guid.NewGuid.ToString, 36)
+                    sql = sql & " , " & cp_ToStr("T", "Smalt.Rifiuti (" & dos.Estimate.GarbageDisposalPerc & "%) su Imponibile Totale", 50)
+                    sql = sql & " , " & cp_ToStr("V", dos.Estimate.GarbageDisposalAmount, 0)
+                    sql = sql & " , " & cp_ToStr("V", 1, 0)
+                    sql = sql & " , " & cp_ToStr("T", "VC", 0)
+                    sql = sql & " , " & cp_ToStr("T", "S", 0)
+                    sql = sql & " , " & cp_ToStr("T", "Euro", 0)
+                    sql = sql & " ) "
 
-                    If EseguiSQL(f1, NFILE_Archivi) = 0 Then
+                    If EseguiSQL(sql, NFILE_Archivi) = 0 Then
                         Logga("Non è stato possibile creare la pratica con eServiceId " & dos.EServiceId, LogType.Error)
                         If insertNew Then CancellaPratica(id)
                         Return False
