@@ -9,7 +9,7 @@ Friend Class Config
         txtServer.Text = DMSServices
         txtAccCode.Text = DMSAccCode
 
-        If MinutiSincronizzazione = 0 Then MinutiSincronizzazione = 0
+        If MinutiSincronizzazione = 0 Then MinutiSincronizzazione = MinutiSincronizzazioneDefault
         ' Both spinners accept 0 to 1000; a saved value outside that range makes the assignment
         ' throw.
         minutiSync.Value = MinutiSincronizzazione

@@ -148,7 +148,7 @@ Module Driver
 
                 DMSAccCode = IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "CodiceUtenteDMS", "", False)
                 MinutiSincronizzazione = 0
-                If MinutiSincronizzazione = 0 Then MinutiSincronizzazione = 0
+                If MinutiSincronizzazione = 0 Then MinutiSincronizzazione = MinutiSincronizzazioneDefault
                 TentativiSincronia = MyValDec(IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "TentativiSincronia", "", False))
                 ' TryParse leaves False for anything but "True" or "False" in any case, which is
                 ' the form OpzioniSalva writes back.
@@ -159,9 +159,9 @@ Module Driver
                 ProxyIp = IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "ProxyIp", "", False)
                 ProxyPort = MyValInt(IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "ProxyPort", "", False))
 
-                Dim CheckEs = IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "CheckPraticaEservice", "", False)
+                Dim checkEservice = IniRead(NFILE_ParametriIni, "WCDMSWEBCAR", "CheckPraticaEservice", "", False)
                 ' Only an exact upper-case "S" enables the check. OpzioniSalva writes "S" or "N".
-                If CheckEs = "S" Then
+                If checkEservice = "S" Then
                     CheckPraticaEservice = True
                 Else
                     CheckPraticaEservice = False
@@ -180,14 +180,12 @@ Module Driver
 
                 ' These two flags come from the application settings, not the parameters file, and
                 ' OpzioniSalva does not write them.
-                Dim __inviaClientiCSV = My.Settings.InvioClienti_CSV
-                Dim __inviaClientiService = My.Settings.InvioClienti_Service
-                If __inviaClientiCSV = "S" Then
+                If My.Settings.InvioClienti_CSV = "S" Then
                     blnInviaClientiCSV = True
                 Else
                     blnInviaClientiCSV = False
                 End If
-                If __inviaClientiService = "S" Then
+                If My.Settings.InvioClienti_Service = "S" Then
                     blnInviaClientiServizio = True
                 Else
                     blnInviaClientiServizio = False
@@ -341,8 +339,8 @@ Module Driver
         Logga("CheckPratica", LogType.Info)
 
         Dim result As String = ""
-        Dim _result As String = ""
-        Dim dt As New DataTable
+        Dim resultCliente As String = ""
+        Dim dt As DataTable
         ' This only checks that the company record table has rows.
         dt = ApriDataTable("SELECT * FROM SERVIZ", NFILE_Archivi)
         If dt.Rows.Count = 0 Then
@@ -366,7 +364,7 @@ Module Driver
                 ' Client problems are kept apart and appended after the pratica header, so they
                 ' appear outside the "La pratica ... contiene" block. CheckCliente logs them
                 ' itself.
-                _result = CheckCliente(codCli, statoPratica)
+                resultCliente = CheckCliente(codCli, statoPratica)
 
             End If
 
@@ -446,9 +444,9 @@ Module Driver
             Logga(result, LogType.Warn)
         End If
 
-        If _result <> "" Then
+        If resultCliente <> "" Then
             If result <> "" Then result &= vbNewLine
-            result &= _result
+            result &= resultCliente
         End If
 
         If result = "" Then
@@ -468,7 +466,7 @@ Module Driver
         Logga("CheckCliente", LogType.Info)
 
         Dim result As String = ""
-        Dim dt As New DataTable
+        Dim dt As DataTable
         dt = ApriDataTable("SELECT * FROM CLIENT WHERE F_CODCLI = " & codCli, NFILE_Tabelle)
         If dt.Rows.Count = 0 Then
             If result <> "" Then result &= vbNewLine
@@ -571,8 +569,7 @@ Module Driver
     Function EliminaPratica(praticaId As Long) As Boolean
 
         Logga("EliminaPratica " & praticaId, LogType.Info)
-        Dim result = FunzioniWS.PraticheInvia(praticaId, True)
-        Return result
+        Return FunzioniWS.PraticheInvia(praticaId, True)
 
     End Function
 

@@ -105,7 +105,6 @@ Module Funzioni
                     If Var Is Nothing Then
                         Res = "NULL"
                     Else
-                        Var = Var
                         If Not IsDate(Var) Then
                             Res = "NULL"
                         Else
@@ -196,11 +195,7 @@ Module Funzioni
                         Var = "0"
                     End If
                     Res = Trim(Replace(CStr(Var), ".", Format(0, ".")))
-                    If (True) Then
-                        Res = Format(Res, "#0.00")
-                    Else
-                        Res = Format(Res, "#0")
-                    End If
+                    Res = Format(Res, "#0.00")
                     If Not Format(0, ".") = "." Then
                         Res = Trim(Replace(CStr(Res), Format(0, "."), "."))
                     Else

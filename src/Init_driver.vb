@@ -49,19 +49,19 @@ Public Class Init_driver
     ''' outside the Long range.
     ''' </summary>
     Public Sub InviaCliente(clienteId As Double) Implements IInit_driver.InviaCliente
-        driver.InviaClienti(CLng(clienteId))
+        Driver.InviaClienti(CLng(clienteId))
     End Sub
 
     Public Sub InviaPratica(praticaId As Double) Implements IInit_driver.InviaPratica
-        driver.InviaPratica(CLng(praticaId))
+        Driver.InviaPratica(CLng(praticaId))
     End Sub
 
     Public Sub RiceviCliente(clienteEserviceId As Double) Implements IInit_driver.RiceviCliente
-        driver.RiceviCliente(CLng(clienteEserviceId))
+        Driver.RiceviCliente(CLng(clienteEserviceId))
     End Sub
 
     Public Sub RiceviPratica(praticaEserviceId As Double) Implements IInit_driver.RiceviPratica
-        driver.RiceviPratica(CLng(praticaEserviceId))
+        Driver.RiceviPratica(CLng(praticaEserviceId))
     End Sub
 
     ''' <summary>
@@ -69,26 +69,23 @@ Public Class Init_driver
     ''' </summary>
     Public Function CheckPratica(numeroPratica As Double) As String Implements IInit_driver.CheckPratica
 
-        Dim returnvalue As String
-        returnvalue = driver.CheckPratica(CLng(numeroPratica), enums.WinCarStatoPratica.Aperta)
-
-        Return returnvalue
+        Return Driver.CheckPratica(CLng(numeroPratica), enums.WinCarStatoPratica.Aperta)
     End Function
 
     Public Function CheckCliente(codiceCliente As Double) As String Implements IInit_driver.CheckCliente
-        Return driver.CheckCliente(CLng(codiceCliente), enums.WinCarStatoPratica.Aperta)
+        Return Driver.CheckCliente(CLng(codiceCliente), enums.WinCarStatoPratica.Aperta)
     End Function
 
     ''' <summary>
     ''' Shared and not part of IInit_driver, so COM clients cannot reach it through the interface.
     ''' </summary>
     Public Shared Function CheckPratica2(numeroPratica As Double) As String
-        Return driver.CheckPratica(CLng(numeroPratica), enums.WinCarStatoPratica.Aperta)
+        Return Driver.CheckPratica(CLng(numeroPratica), enums.WinCarStatoPratica.Aperta)
     End Function
 
 
     Public Function EliminaPratica(praticaId As Double) As Boolean Implements IInit_driver.EliminaPratica
-        Return driver.EliminaPratica(CLng(praticaId))
+        Return Driver.EliminaPratica(CLng(praticaId))
     End Function
 
 End Class
