@@ -57,7 +57,7 @@ Friend Class Config
             Me.Hide()
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvCliCSV.Click
+    Private Sub btnInvCliCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvCliCSV.Click
         Dim clisRows() As String
         Dim f As Form
 
@@ -88,13 +88,13 @@ Friend Class Config
             f.Height = Me.Height
             f.Left = Me.Left
             f.Top = Me.Top
-            Dim l As New ListBox
+            Dim lista As New ListBox
             ' Index 1 needs the returned text to have at least two parts; otherwise the exception
             ' is logged and shown below and no list is shown.
             clisRows = dati.Split({vbCrLf}, 2, StringSplitOptions.None)(1).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries)
-            l.Items.AddRange(clisRows)
-            l.Dock = DockStyle.Fill
-            f.Controls.Add(l)
+            lista.Items.AddRange(clisRows)
+            lista.Dock = DockStyle.Fill
+            f.Controls.Add(lista)
             ' The list window is made topmost in place of this dialog so it is not hidden behind
             ' it; topmost is restored afterwards.
             Me.TopMost = False
@@ -113,7 +113,7 @@ Friend Class Config
             Me.Cursor = Cursors.Default
         End Try
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvCli.Click
+    Private Sub btnInvCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInvCli.Click
 
         If MessageBox.Show("Procedere con la sincronizzazione dei clienti da wincar verso eService?", "wcDMSWincar", _
                   MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Return

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 
 Public Class LogConsole
 
-    Private Sub Console_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub LogConsole_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim r As Rectangle = Screen.GetWorkingArea(Me)
 
 
@@ -51,7 +51,7 @@ Public Class LogConsole
     ''' <summary>
     ''' Resets the button, timer, log text and counter so the next display starts clean.
     ''' </summary>
-    Private Sub Console_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+    Private Sub LogConsole_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
         Button1.Visible = False
         Button1.Text = ""

@@ -1,6 +1,6 @@
 Class Test
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         FunzioniWS.ClientiInvia(0)
 
     End Sub
@@ -83,7 +83,7 @@ Class Test
             Dim frm As New Form
             frm.Width = 300
             frm.Height = 300
-            Dim txt As New ListBox
+            Dim lista As New ListBox
 
             ' Index 1 needs at least one line break in exportOutput. Without one, the exception
             ' goes to the Catch, which logs and shows it, and no error list appears.
@@ -91,10 +91,10 @@ Class Test
 
             ' Each line of the second segment becomes one item in the list shown to the user.
             Dim listaErrori As String() = errori.Split(vbLf)
-            txt.Items.AddRange(listaErrori)
+            lista.Items.AddRange(listaErrori)
 
-            txt.Dock = DockStyle.Fill
-            frm.Controls.Add(txt)
+            lista.Dock = DockStyle.Fill
+            frm.Controls.Add(lista)
 
             ' The test form gives up TopMost so the result window can show above it, and takes
             ' TopMost back once that window closes.
